@@ -53,6 +53,8 @@ Public Class sForceDT
 
         Dim Sresult As Boolean
         Try
+            ' A custom endpoint from the Proxy settings receives the login.
+            If globalEndpointURL <> "" Then globalSForce.Url = globalEndpointURL
             loginResult = globalSForce.login(UserName, Password)
         Catch se As SoapHeaderException
             Sresult = False

@@ -1,0 +1,79 @@
+' Stand-in for the Janus edit controls (UIButton, UICheckBox, UIGroupBox, EditBox): plain Windows
+' Forms controls with the members the program's forms use.
+Namespace Janus.Windows.UI
+    Public Enum Appearance
+        FlatBorderless
+    End Enum
+End Namespace
+
+Namespace Janus.Windows.EditControls
+    Public Enum BackgroundStyle
+        Panel
+        None
+    End Enum
+
+    Public Enum ButtonStyle
+        ImageAndText
+    End Enum
+
+    Public Class UIButton
+        Inherits Button
+        Public ButtonStyle As ButtonStyle
+        Private _appearance As Janus.Windows.UI.Appearance
+
+        Public Property Appearance() As Janus.Windows.UI.Appearance
+            Get
+                Return _appearance
+            End Get
+            Set(ByVal value As Janus.Windows.UI.Appearance)
+                _appearance = value
+                FlatStyle = FlatStyle.Flat
+                FlatAppearance.BorderSize = 0
+            End Set
+        End Property
+    End Class
+
+    Public Class UICheckBox
+        Inherits CheckBox
+    End Class
+
+    ''' <summary>
+    ''' A panel that draws its Text as a caption above a border.
+    ''' </summary>
+    Public Class UIGroupBox
+        Inherits Panel
+        Implements System.ComponentModel.ISupportInitialize
+        Public BackgroundStyle As BackgroundStyle
+
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+        End Sub
+
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            ControlPaint.DrawBorder(e.Graphics, ClientRectangle, SystemColors.ControlDark, ButtonBorderStyle.Solid)
+            e.Graphics.DrawString(Text, Font, SystemBrushes.ControlText, 4, 1)
+        End Sub
+    End Class
+End Namespace
+
+Namespace Janus.Windows.GridEX.EditControls
+    Public Class EditBox
+        Inherits TextBox
+        Public AutoScrollMargin As Size
+        Public AutoScrollMinSize As Size
+        Private _textAlignment As TextAlignment
+
+        Public Property TextAlignment() As TextAlignment
+            Get
+                Return _textAlignment
+            End Get
+            Set(ByVal value As TextAlignment)
+                _textAlignment = value
+                TextAlign = New HorizontalAlignment() {HorizontalAlignment.Left, HorizontalAlignment.Center, HorizontalAlignment.Right}(value)
+            End Set
+        End Property
+    End Class
+End Namespace

@@ -1,0 +1,13 @@
+#!/usr/bin/env bash
+# Builds the program, the stand-ins and the tests, then runs the tests under Mono with Xvfb.
+# Ends with a line "N passed, N failed".
+set -e
+cd "$(dirname "$0")"
+dotnet build -nologo -v q SendToSalesforce.Tests.vbproj
+export MONO_IOMAP=all
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+set +e
+xvfb-run -a mono "$runner" bin/Debug/net48/SendToSalesforce.Tests.dll -parallel none -noshadow -noappdomain | tee /tmp/s2s-tests.log
+status=${PIPESTATUS[0]}
+awk -F'[:,]' '/Total:/ { print $2 - $4 - $6 - $8 " passed, " $4 + $6 " failed" }' /tmp/s2s-tests.log
+exit $status
