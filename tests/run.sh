@@ -3,7 +3,7 @@
 # Ends with a line "N passed, N failed".
 set -e
 cd "$(dirname "$0")"
-dotnet build -nologo -v q SendToSalesforce.Tests.vbproj
+dotnet build -nologo -v q -clp:ErrorsOnly SendToSalesforce.Tests.vbproj
 export MONO_IOMAP=all
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 set +e

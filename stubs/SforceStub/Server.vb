@@ -106,7 +106,7 @@ Public Module Server
         Catch f As Fault
             Console.WriteLine("fault " & f.Code & ": " & f.Message)
             status = 500
-            xml = "<soapenv:Fault xmlns:sf=""urn:fault.partner.soap.sforce.com""><faultcode>sf:" & f.Code & "</faultcode><faultstring>" & Esc(f.Code & ": " & f.Message) & "</faultstring></soapenv:Fault>"
+            xml = "<soapenv:Fault xmlns:sf=""urn:fault.partner.soap.sforce.com""><faultcode>sf:" & f.Code & "</faultcode><faultstring>" & Esc(f.Code & ": " & f.Message) & "</faultstring><detail><sf:exceptionCode>" & f.Code & "</sf:exceptionCode></detail></soapenv:Fault>"
         End Try
         Reply(ctx, status, "text/xml; charset=utf-8", "<?xml version=""1.0"" encoding=""UTF-8""?><soapenv:Envelope xmlns:soapenv=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xmlns:sf=""urn:sobject.partner.soap.sforce.com""><soapenv:Body>" & xml & "</soapenv:Body></soapenv:Envelope>", zip)
     End Sub
