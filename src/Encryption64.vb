@@ -10,7 +10,7 @@ Public Class Encryption64
     Public Function DecryptFromBase64String(ByVal stringToDecrypt As String, ByVal sEncryptionKey As String, Optional ByVal DefaultVal As String = "") As String
         Dim inputByteArray(stringToDecrypt.Length) As Byte
         Try
-            key = System.Text.Encoding.UTF8.GetBytes(Left(sEncryptionKey, 8))
+            key = System.Text.Encoding.UTF8.GetBytes(Left(sEncryptionKey, 8).PadRight(8))
             Dim des As New DESCryptoServiceProvider()
             inputByteArray = Convert.FromBase64String(stringToDecrypt)
             Dim ms As New System.IO.MemoryStream()
@@ -25,7 +25,8 @@ Public Class Encryption64
     End Function
     Public Function EncryptToBase64String(ByVal stringToEncrypt As String, ByVal SEncryptionKey As String) As String
         Try
-            key = System.Text.Encoding.UTF8.GetBytes(Left(SEncryptionKey, 8))
+            ' DES takes an 8-byte key, so a shorter one is padded with spaces.
+            key = System.Text.Encoding.UTF8.GetBytes(Left(SEncryptionKey, 8).PadRight(8))
             Dim des As New DESCryptoServiceProvider()
             Dim inputByteArray() As Byte
             inputByteArray = Encoding.UTF8.GetBytes(stringToEncrypt)

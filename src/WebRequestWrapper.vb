@@ -22,9 +22,17 @@ Public Class WebRequestWrapper
         Return wr.GetRequestStream()
     End Function
 
+    ''' <summary>
+    ''' A fault comes with an error status; its reply is unzipped too, so that the client reads
+    ''' it as a SoapException.
+    ''' </summary>
     Public Overrides Function GetResponse() As System.Net.WebResponse
-        If acceptZipped Then Return New WebResponseWrapper(wr.GetResponse())
-        Return wr.GetResponse()
+        If Not acceptZipped Then Return wr.GetResponse()
+        Try
+            Return New WebResponseWrapper(wr.GetResponse())
+        Catch ex As System.Net.WebException When ex.Response IsNot Nothing
+            Throw New System.Net.WebException(ex.Message, ex, ex.Status, New WebResponseWrapper(ex.Response))
+        End Try
     End Function
 
     Public Overrides Property Method() As String

@@ -523,7 +523,10 @@ Public Class s2sfdc
     End Sub
 
     Private Sub nagScreen()
-
+        ' The advert panel's own texts, with the question whether to learn more.
+        If (MsgBox(Label1.Text + vbCrLf + Label2.Text + vbCrLf + Label3.Text + vbCrLf + vbCrLf + Label4.Text + vbCrLf + vbCrLf + "Learn more?", vbYesNo + vbQuestion, "Send2Salesforce") = vbYes) Then
+            ShowDTPage()
+        End If
     End Sub
 
     Private Sub UiButtonProxy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UiButtonProxy.Click

@@ -31,6 +31,14 @@ Namespace Janus.Windows.EditControls
                 FlatAppearance.BorderSize = 0
             End Set
         End Property
+
+        ''' <summary>
+        ''' Writes the caption itself on buttons too low for the Windows Forms one.
+        ''' </summary>
+        Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
+            MyBase.OnPaint(e)
+            If Height < 20 Then TextRenderer.DrawText(e.Graphics, Text, Font, ClientRectangle, If(Enabled, ForeColor, SystemColors.GrayText))
+        End Sub
     End Class
 
     Public Class UICheckBox
