@@ -155,6 +155,7 @@ Namespace Janus.Windows.GridEX
                 If column.ButtonStyle = ButtonStyle.Image Then
                     gridColumn = New DataGridViewImageColumn
                     CType(gridColumn, DataGridViewImageColumn).Image = column.ButtonImage
+                    gridColumn.DefaultCellStyle.NullValue = column.ButtonImage
                     gridColumn.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
                 Else
                     gridColumn = New DataGridViewTextBoxColumn
