@@ -7,7 +7,8 @@ dotnet build -nologo -v q -clp:ErrorsOnly SendToSalesforce.Tests.vbproj
 export MONO_IOMAP=all
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 set +e
-xvfb-run -a mono "$runner" "$PWD/bin/Debug/net48/SendToSalesforce.Tests.dll" -parallel none -noshadow -noappdomain | tee /tmp/s2s-tests.log
+# A home of their own keeps the settings that the tests store apart from the user's.
+HOME=$(mktemp -d) xvfb-run -a mono "$runner" "$PWD/bin/Debug/net48/SendToSalesforce.Tests.dll" -parallel none -noshadow -noappdomain | tee /tmp/s2s-tests.log
 status=${PIPESTATUS[0]}
 awk -F'[:,]' '/Total:/ { print $2 - $4 - $6 - $8 " passed, " $4 + $6 " failed" }' /tmp/s2s-tests.log
 exit $status
