@@ -137,6 +137,9 @@ Public Class MainWindowTests
         Assert.Equal("proxy.invalid", GetSetting("Send2Salesforce", "Globals", "ProxyServer", ""))
         Assert.Equal("proxyuser", encryption.DecryptFromBase64String(GetSetting("Send2Salesforce", "Globals", "ProxyUserName", ""), "AlvoRix"))
         Assert.Equal(New Uri("http://proxy.invalid:3128"), CType(Net.WebRequest.DefaultWebProxy, Net.WebProxy).Address)
+        Net.WebRequest.DefaultWebProxy = Nothing
+        Open(Of s2sfdc)()
+        Assert.Equal(New Uri("http://proxy.invalid:3128"), CType(Net.WebRequest.DefaultWebProxy, Net.WebProxy).Address)
 
         Dim cancelled As ProxySetting = Open(Of ProxySetting)()
         Assert.Equal("proxyuser", cancelled.OptionTbUserName.Text)
