@@ -129,7 +129,7 @@ Public Module Server
     End Sub
 
     Private Function Dispatch(ByVal op As XmlElement, ByVal envelope As XmlElement, ByVal req As HttpListenerRequest) As String
-        Console.WriteLine(op.LocalName & " " & String.Join(" ", op.ChildNodes.OfType(Of XmlElement)().Where(Function(e) e.LocalName <> "sObjects").Select(Function(e) e.InnerText).Take(3)))
+        Console.WriteLine(op.LocalName & " " & String.Join(" ", op.ChildNodes.OfType(Of XmlElement)().Where(Function(e) e.LocalName <> "sObjects").Select(Function(e) e.InnerText).Take(1)))
         Select Case op.LocalName
             Case "login"
                 Dim user As XmlElement = users.FirstOrDefault(Function(u) u.GetAttribute("username") = ChildText(op, "username") AndAlso u.GetAttribute("password") = ChildText(op, "password"))
