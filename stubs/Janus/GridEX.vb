@@ -155,7 +155,6 @@ Namespace Janus.Windows.GridEX
                 If column.ButtonStyle = ButtonStyle.Image Then
                     gridColumn = New DataGridViewImageColumn
                     CType(gridColumn, DataGridViewImageColumn).Image = column.ButtonImage
-                    gridColumn.DefaultCellStyle.NullValue = column.ButtonImage
                     gridColumn.AutoSizeMode = DataGridViewAutoSizeColumnMode.None
                 Else
                     gridColumn = New DataGridViewTextBoxColumn
@@ -179,6 +178,12 @@ Namespace Janus.Windows.GridEX
             Columns.Clear()
             Layouts.Clear()
             RootTable = New GridEXTable
+        End Sub
+
+        Protected Overrides Sub OnCellFormatting(ByVal e As DataGridViewCellFormattingEventArgs)
+            MyBase.OnCellFormatting(e)
+            Dim column As GridEXColumn = CType(Columns(e.ColumnIndex).Tag, GridEXColumn)
+            If column.ButtonStyle = ButtonStyle.Image Then e.Value = column.ButtonImage
         End Sub
 
         Protected Overrides Sub OnCellClick(ByVal e As DataGridViewCellEventArgs)
