@@ -19,14 +19,9 @@ Namespace Janus.Windows.EditControls
     Public Class UIButton
         Inherits Button
         Public ButtonStyle As ButtonStyle
-        Private _appearance As Janus.Windows.UI.Appearance
 
-        Public Property Appearance() As Janus.Windows.UI.Appearance
-            Get
-                Return _appearance
-            End Get
+        Public WriteOnly Property Appearance() As Janus.Windows.UI.Appearance
             Set(ByVal value As Janus.Windows.UI.Appearance)
-                _appearance = value
                 FlatStyle = FlatStyle.Flat
                 FlatAppearance.BorderSize = 0
             End Set
@@ -72,14 +67,9 @@ Namespace Janus.Windows.GridEX.EditControls
         Inherits TextBox
         Public AutoScrollMargin As Size
         Public AutoScrollMinSize As Size
-        Private _textAlignment As TextAlignment
 
-        Public Property TextAlignment() As TextAlignment
-            Get
-                Return _textAlignment
-            End Get
+        Public WriteOnly Property TextAlignment() As TextAlignment
             Set(ByVal value As TextAlignment)
-                _textAlignment = value
                 TextAlign = New HorizontalAlignment() {HorizontalAlignment.Left, HorizontalAlignment.Center, HorizontalAlignment.Right}(value)
             End Set
         End Property

@@ -119,19 +119,13 @@ Namespace Janus.Windows.GridEX
             AutoGenerateColumns = False
         End Sub
 
-        Public Property RowHeaders() As InheritableBoolean
-            Get
-                Return If(RowHeadersVisible, InheritableBoolean.True, InheritableBoolean.False)
-            End Get
+        Public WriteOnly Property RowHeaders() As InheritableBoolean
             Set(ByVal value As InheritableBoolean)
                 RowHeadersVisible = (value = InheritableBoolean.True)
             End Set
         End Property
 
-        Public Property ColumnAutoResize() As Boolean
-            Get
-                Return AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
-            End Get
+        Public WriteOnly Property ColumnAutoResize() As Boolean
             Set(ByVal value As Boolean)
                 AutoSizeColumnsMode = If(value, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
             End Set
