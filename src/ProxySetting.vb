@@ -36,7 +36,8 @@ Public Class ProxySetting
         globalProxyServer = OptionsTbProxyServer.Text
         globalProxyServer = globalProxyServer.Replace("http://", "")
         SaveSetting("Send2Salesforce", "Globals", "ProxyServer", globalProxyServer.ToString())
-        globalProxyPort = CInt(OptionTbPort.Text)
+        ' A port that is not a number leaves the one in use, so the other settings are still saved.
+        If IsNumeric(OptionTbPort.Text) Then globalProxyPort = CInt(OptionTbPort.Text)
         SaveSetting("Send2Salesforce", "Globals", "ProxyPort", globalProxyPort.ToString())
         ' Only user name, password and domain are encrypted; server, port and endpoint are saved
         ' as plain text.

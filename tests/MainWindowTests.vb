@@ -149,8 +149,10 @@ Public Class MainWindowTests
 
         Dim off As ProxySetting = Open(Of ProxySetting)()
         off.cbUseProxy.Checked = False
+        off.OptionTbPort.Text = ""
         off.UiButtonOK.PerformClick()
         Assert.Equal("False", GetSetting("Send2Salesforce", "Globals", "UseProxy", ""))
+        Assert.Equal("3128", GetSetting("Send2Salesforce", "Globals", "ProxyPort", ""))
         Assert.True(New sForceDT().Login(User, Password))
     End Sub
 
