@@ -271,7 +271,10 @@ Public Class sForceDT
                 myUpdates(Index) = Ocontact
             Next
 
-            results = globalSForce.update(myUpdates)
+            ' Sent in chunks of globalUpdateMax, as UpdateObjectsFromIDs does.
+            For Index = 0 To UBound(myUpdates) Step globalUpdateMax
+                results = globalSForce.update(myUpdates.Skip(Index).Take(globalUpdateMax).ToArray())
+            Next
         End If
     End Sub
 
@@ -984,8 +987,11 @@ Public Class sForceDT
         oConts = cloneSfObjs(objtype, ObjFieldName, ObjectID, MasterAccountID, FieldList, MasterOwnerID)
         If Not IsNothing(oConts) Then
             Dim sResults() As Sforce30.SaveResult
-            ' These are new copies, and the original records are left unchanged.
-            sResults = globalSForce.create(oConts)
+            ' These are new copies, and the original records are left unchanged. They are
+            ' created in chunks of globalUpdateMax.
+            For i As Integer = 0 To UBound(oConts) Step globalUpdateMax
+                sResults = globalSForce.create(oConts.Skip(i).Take(globalUpdateMax).ToArray())
+            Next
         End If
 
     End Sub

@@ -8,6 +8,18 @@ Public Class DataCallTests
         Return dt.InsertObject("Account", {"Name", "BillingCity"}, {name, "Nowhere"}, "")
     End Function
 
+    ''' <summary>
+    ''' More records than the service takes in one call, each with the same field values.
+    ''' </summary>
+    Private Sub InsertMany(ByVal table As String, ByVal flist() As String, ByVal dlist() As String)
+        Dim batch As New sForceDT.BatchInsertObjects
+        batch.tableName = table
+        For i As Integer = 0 To 200
+            batch.addInsertObject(flist, dlist, Nothing, "")
+        Next
+        batch.forceInsert()
+    End Sub
+
     <Fact>
     Public Sub LoginSearchAndCreateGoZippedToTheStandIn()
         Dim ds As DataSet = dt.GetSearchResults("FIND {""acme""} RETURNING contact(id,firstname, lastname,email),account(id,name,billingcity,billingstate)")
@@ -56,6 +68,9 @@ Public Class DataCallTests
         Assert.Equal("Seventy", Rec(id).Fields("BillingCity"))
         dt.UpdateObjects("Account", "nobody has this", "Name", "System.String", {"BillingCity"}, {"Never"}, "")
         Assert.DoesNotContain(Server.Records, Function(r) r.Fields.ContainsKey("BillingCity") AndAlso r.Fields("BillingCity") = "Never")
+        InsertMany("Account", {"Name", "BillingCity"}, {"Many", "Manyville"})
+        dt.UpdateObjects("Account", "Manyville", "BillingCity", "System.String", {"BillingState"}, {"MN"}, "")
+        Assert.Equal(201, dt.CountSfObjects("Account", "MN", "BillingState"))
     End Sub
 
     <Fact>
@@ -70,6 +85,10 @@ Public Class DataCallTests
         dt.MoveObjectToMaster(master, "Contact", old)
         Assert.Equal(master, Rec(contact).Fields("AccountId"))
         Assert.Equal(2, dt.CountAccountContacts(master))
+        Dim crowded As String = NewAccount("Crowded")
+        InsertMany("Contact", {"LastName", "AccountId"}, {"Crowd", crowded})
+        dt.CloneAndMoveToMaster("Contact", "AccountId", crowded, master, "LastName,AccountId", "")
+        Assert.Equal(203, dt.CountAccountContacts(master))
     End Sub
 
     <Fact>

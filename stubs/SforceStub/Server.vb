@@ -164,6 +164,7 @@ Public Module Server
                 Return sb.Append("<label>" & def.GetAttribute("name") & "</label><name>" & def.GetAttribute("name") & "</name></result>").ToString()
             Case "create", "update"
                 Dim sb As New Text.StringBuilder
+                If op.GetElementsByTagName("sObjects", partnerNs).Count > 200 Then Throw New Fault("EXCEEDED_ID_LIMIT", "At most 200 records can be sent in one call")
                 For Each obj As XmlElement In op.GetElementsByTagName("sObjects", partnerNs)
                     sb.Append(Save(obj, op.LocalName = "create"))
                 Next
