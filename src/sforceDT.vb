@@ -1304,8 +1304,11 @@ Public Class sForceDT
                     returnString = ""
                     For j = 0 To objvXml.Length - 1
                         ' The columns follow the order in which the fields arrive in Any, one
-                        ' line per record.
-                        returnString = returnString & objvXml(j).InnerText & ","
+                        ' line per record. A value holding a comma, quote or line break is
+                        ' quoted, with its quotes doubled.
+                        sField = objvXml(j).InnerText
+                        If sField.IndexOfAny({","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then sField = """" & sField.Replace("""", """""") & """"
+                        returnString = returnString & sField & ","
                     Next j
 
                     ' TrimEnd removes every trailing comma, so empty trailing values also drop

@@ -240,6 +240,8 @@ Public Class DataCallTests
         Assert.Equal("003000000000001AAA,Jane,Doe" & vbCrLf & "003000000000002AAA,John,Smith" & vbCrLf,
                      dt.getOriginalCSVdata("Contact", "001000000000001AAA", "AccountId", "System.String", {"Id", "FirstName", "LastName"}, ""))
         Assert.Equal("006000000000002AAA" & vbCrLf, dt.getOriginalCSVdata("Opportunity", "true", "IsWon", "System.Boolean", {"Id"}, ""))
+        Dim quoted As String = dt.InsertObject("Contact", {"FirstName", "LastName"}, {"Mary" & vbLf & "Ann", "Doe, ""Jr"""}, "")
+        Assert.Equal(quoted & ",""Mary" & vbLf & "Ann"",""Doe, """"Jr""""""" & vbCrLf, dt.getOriginalCSVdata("Contact", quoted, "Id", "System.String", {"Id", "FirstName", "LastName"}, ""))
         Dim saves() As Sforce30.SaveResult = globalSForce.create({New Sforce30.sObject With {.type = "Contact"}, New Sforce30.sObject With {.type = "Nope"}})
         Dim lines() As String = dt.getReturnErrors(saves).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
         Assert.Equal(2, lines.Length)
