@@ -1141,7 +1141,7 @@ Public Class sForceDT
         Dim i As Integer
         Dim j As Integer
         Dim ContactRows() As DataRow
-        Dim parentIds() As String
+        Dim parentIds() As String = {}
         Dim newColumn As DataColumn
         Dim compId As String
         Dim IDCout As Integer

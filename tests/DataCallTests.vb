@@ -216,6 +216,9 @@ Public Class DataCallTests
         Next
         Dim parents As DataTable = dt.GetParentDataSet(contacts, "Children", "AccountId", "Account", "Id", "Name").Tables("Account")
         Assert.Equal({"Acme Corporation", "Globex Inc"}, parents.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Name"))))
+        children.Rows.Clear()
+        children.Rows.Add("")
+        Assert.Equal(0, dt.GetParentDataSet(contacts, "Children", "AccountId", "Account", "Id", "Name").Tables("Account").Rows.Count)
     End Sub
 
     <Fact>
