@@ -29,6 +29,13 @@ Public Class WebResponseWrapper
         Return response_stream
     End Function
 
+    ''' <summary>
+    ''' Closes the wrapped response, which releases its stream and connection.
+    ''' </summary>
+    Public Overrides Sub Close()
+        wr.Close()
+    End Sub
+
     Public Overrides Property ContentLength() As Long
         Get
             Return wr.ContentLength

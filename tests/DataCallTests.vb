@@ -29,6 +29,21 @@ Public Class DataCallTests
         Assert.Equal("Initech", Rec(id).Fields("Name"))
         Assert.Null(dt.InsertObject("NoSuchObject", {"Name"}, {"x"}, ""))
         Assert.Null(dt.InsertObject("Account", {"BillingCity"}, {"no name"}, ""))
+        Dim frontDoor As New Uri(Url.Replace("/services/Soap/u/3.0", "/secur/frontdoor.jsp"))
+        ' With one connection allowed, the second request waits until the first response is closed.
+        Dim point As Net.ServicePoint = Net.ServicePointManager.FindServicePoint(frontDoor)
+        Dim limit As Integer = point.ConnectionLimit
+        point.ConnectionLimit = 1
+        Try
+            For i As Integer = 1 To 2
+                Dim request As Net.WebRequest = Net.WebRequest.Create(frontDoor)
+                request.Timeout = 3000
+                Using response As New WebResponseWrapper(request.GetResponse())
+                End Using
+            Next
+        Finally
+            point.ConnectionLimit = limit
+        End Try
     End Sub
 
     <Fact>
