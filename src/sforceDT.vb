@@ -626,6 +626,9 @@ Public Class sForceDT
         Public Sub forceDelete()
             Dim returnList As String = ""
             Dim Index As Integer
+            If deleteObjectIndex = 0 Then
+                Exit Sub
+            End If
             Dim results As Sforce30.DeleteResult() = globalSForce.delete(m_deleteObjects)
             m_deleteObjects = Nothing
             deleteObjectIndex = 0
