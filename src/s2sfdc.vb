@@ -14,7 +14,7 @@ Public Class s2sfdc
     ''' <summary>
     ''' PlaySound returns zero on failure, which the callers use to fall back to Beep.
     ''' </summary>
-    Private Declare Function PlaySound& Lib "winmm.dll" Alias "PlaySoundA" (ByVal lpszName As String, ByVal hModule As Long, ByVal dwFlags As Long)
+    Private Declare Function PlaySound Lib "winmm.dll" Alias "PlaySoundA" (ByVal lpszName As String, ByVal hModule As IntPtr, ByVal dwFlags As Integer) As Integer
     Public Const SND_NOSTOP = &H10         ' Don't stop any currently playing sound.
     Public Const SND_ASYNC = &H1         ' play asynchronously
     Public Const SND_LOOP = &H8         ' loop the sound
