@@ -225,7 +225,7 @@ Public Class sForceDT
                 Case "system.double"
                     If Not IsSoqlNumber(idValue) Then
                         sField = sField + " = '" + EscapeSoqlValue(idValue) + "'"
-                    ElseIf idValue.IndexOf(".") > 0 Then
+                    ElseIf idValue.IndexOfAny(".eE".ToCharArray()) >= 0 Then
                         sField = sField + " = " + idValue
                     Else
                         ' Whole numbers get ".0" appended, so "42" is sent as = 42.0.
@@ -1278,7 +1278,7 @@ Public Class sForceDT
             Case "system.double"
                 If Not IsSoqlNumber(idValue) Then
                     sQuery = sQuery & " = '" & EscapeSoqlValue(idValue) & "'"
-                ElseIf idValue.IndexOf(".") > 0 Then
+                ElseIf idValue.IndexOfAny(".eE".ToCharArray()) >= 0 Then
                     sQuery = sQuery & " = " & idValue
                 Else
                     sQuery = sQuery & " = " & idValue & ".0"

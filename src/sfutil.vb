@@ -314,15 +314,15 @@ Friend Module sfutil
         Try
             stArr = Split(listStr, splitChar)
             baseArr = Split(baseStr, ",")
-            For Each tStr In stArr
-                For Each loopStr In baseArr
-                    ' Every match is counted, so duplicates in either list raise the count.
-                    If loopStr.ToUpper.Equals(tStr.ToUpper) Then rCount += 1
+            For Each loopStr In baseArr
+                For Each tStr In stArr
+                    ' Each baseStr item counts once, however often listStr holds it.
+                    If loopStr.ToUpper.Equals(tStr.ToUpper) Then rCount += 1 : Exit For
                 Next
             Next
 
-            ' True when the total matches equal the number of baseStr items. "a,b" against
-            ' "a;b" gives 2 and returns True, and so does "a,b" against "a;a".
+            ' True when every baseStr item is in listStr. "a,b" against "a;b" gives 2 and
+            ' returns True; against "a;a" it gives 1 and returns False.
             If UBound(baseArr) = rCount - 1 Then
                 Return True
             Else
