@@ -92,7 +92,7 @@ Public Class sForceDT
         Dim objFile As New System.IO.FileInfo(filename)
         Dim sResult() As Sforce30.SaveResult
         Dim myInserts(0) As Sforce30.sObject
-        Dim Ocontact As Sforce30.sObject
+        Dim record As Sforce30.sObject
         ReDim Preserve v_Xml(2)
         v_Xml(0) = myDOM.CreateElement("ParentId")
         v_Xml(0).InnerText = id
@@ -102,11 +102,11 @@ Public Class sForceDT
         ' The whole file is read into memory and sent as base64 text in the Body field.
         v_Xml(2).InnerText = getFileBase64String(filename)
 
-        Ocontact = New Sforce30.sObject
-        Ocontact.type = "Attachment"
-        Ocontact.Any = v_Xml
+        record = New Sforce30.sObject
+        record.type = "Attachment"
+        record.Any = v_Xml
 
-        myInserts(0) = Ocontact
+        myInserts(0) = record
         Try
             sResult = globalSForce.create(myInserts)
         Catch se As SoapException
@@ -143,23 +143,21 @@ Public Class sForceDT
         Dim i As Integer
         Dim j As Integer
         Dim updateIDx As Integer
-        Dim updus2x() As String
-        Dim updateMaxX As Integer
+        Dim chunkIds() As String
         Dim myDOM As New XmlDocument
         Dim v_Xml() As XmlElement
         Dim results() As Sforce30.SaveResult
-        Dim Ocontact As Sforce30.sObject
+        Dim record As Sforce30.sObject
         Dim myUpdates() As Sforce30.sObject
-        updateMaxX = globalUpdateMax
         ' The ids are sent in chunks of globalUpdateMax. With 450 ids and a maximum of 200,
         ' the chunks are 0-199, 200-399 and 400-449, which means three update calls. An empty
         ' array sends nothing.
-        For updateIDx = 0 To UBound(ids) Step updateMaxX
-            ReDim updus2x(0)
+        For updateIDx = 0 To UBound(ids) Step globalUpdateMax
+            ReDim chunkIds(0)
             ' Math.Min trims the last chunk to the ids that remain.
             For j = updateIDx To Math.Min(UBound(ids), updateIDx + globalUpdateMax - 1)
-                ReDim Preserve updus2x(j - updateIDx)
-                updus2x(j - updateIDx) = ids(j)
+                ReDim Preserve chunkIds(j - updateIDx)
+                chunkIds(j - updateIDx) = ids(j)
             Next
             If Not (IsNothing(flist)) Then
                 ' dlist is read by flist's index, so it must have at least as many entries as
@@ -170,22 +168,22 @@ Public Class sForceDT
                     v_Xml(Index).InnerText = dlist(Index)
                 Next
             End If
-            ReDim myUpdates(UBound(updus2x))
-            For Index = 0 To UBound(updus2x)
-                Ocontact = New Sforce30.sObject
-                Ocontact.type = tableName
-                Ocontact.Id = updus2x(Index)
+            ReDim myUpdates(UBound(chunkIds))
+            For Index = 0 To UBound(chunkIds)
+                record = New Sforce30.sObject
+                record.type = tableName
+                record.Id = chunkIds(Index)
                 If Not (IsNothing(flist)) Then
                     ' Every record in the chunk shares this one element array, so all ids
                     ' receive identical field values.
-                    Ocontact.Any = v_Xml
+                    record.Any = v_Xml
                 End If
                 ' new code
                 If Not (IsNothing(nullList)) Then
-                    Ocontact.fieldsToNull = nullList
+                    record.fieldsToNull = nullList
                 End If
                 ' end new code
-                myUpdates(Index) = Ocontact
+                myUpdates(Index) = record
             Next
             results = globalSForce.update(myUpdates)
         Next updateIDx
@@ -204,48 +202,48 @@ Public Class sForceDT
         Dim myDOM As New XmlDocument
         Dim v_Xml() As XmlElement
         Dim results() As Sforce30.SaveResult
-        Dim Ocontact As Sforce30.sObject
+        Dim record As Sforce30.sObject
 
         Dim myUpdates() As Sforce30.sObject
-        Dim updus2() As String
-        Dim sField As String
+        Dim updateIds() As String
+        Dim sQuery As String
 
 
         ' An "id" field in any case is treated as the record Id directly. Other fields are
         ' looked up by query and may match many records.
         If idField.ToLower = "id" Then
-            ReDim updus2(0)
-            updus2(0) = idValue
+            ReDim updateIds(0)
+            updateIds(0) = idValue
         Else
             ' need to run a select
-            sField = "Select Id From " + tableName + " Where " + idField
+            sQuery = "Select Id From " + tableName + " Where " + idField
             Select Case FieldType.ToLower
                 Case "system.string"
-                    sField = sField + " = '" + EscapeSoqlValue(idValue) + "'"
+                    sQuery = sQuery + " = '" + EscapeSoqlValue(idValue) + "'"
                 Case "system.double"
                     If Not IsSoqlNumber(idValue) Then
-                        sField = sField + " = '" + EscapeSoqlValue(idValue) + "'"
+                        sQuery = sQuery + " = '" + EscapeSoqlValue(idValue) + "'"
                     ElseIf idValue.IndexOfAny(".eE".ToCharArray()) >= 0 Then
-                        sField = sField + " = " + idValue
+                        sQuery = sQuery + " = " + idValue
                     Else
                         ' Whole numbers get ".0" appended, so "42" is sent as = 42.0.
                         ' Non-numeric text is quoted instead.
-                        sField = sField + " = " + idValue + ".0"
+                        sQuery = sQuery + " = " + idValue + ".0"
                     End If
                 ' Reached when a Boolean True is passed as FieldType, as MoveObjectToMaster
                 ' does. The value is still quoted and escaped like a string.
                 Case "true"
-                    sField = sField + " = '" + EscapeSoqlValue(idValue) + "'"
+                    sQuery = sQuery + " = '" + EscapeSoqlValue(idValue) + "'"
                 Case Else
-                    sField = sField + " = '" + EscapeSoqlValue(idValue) + "'"
+                    sQuery = sQuery + " = '" + EscapeSoqlValue(idValue) + "'"
             End Select
 
-            updus2 = getIdsFromQuery(sField)
+            updateIds = getIdsFromQuery(sQuery)
         End If
 
         ' getIdsFromQuery returns Nothing when nothing matches or the query fails. In that
         ' case no update is sent.
-        If Not (IsNothing(updus2)) Then
+        If Not (IsNothing(updateIds)) Then
             If Not (IsNothing(flist)) Then
                 ReDim v_Xml(UBound(flist))
                 For Index = 0 To UBound(flist)
@@ -253,22 +251,22 @@ Public Class sForceDT
                     v_Xml(Index).InnerText = dlist(Index)
                 Next
             End If
-            ReDim myUpdates(UBound(updus2))
-            For Index = 0 To UBound(updus2)
-                Ocontact = New Sforce30.sObject
-                Ocontact.type = tableName
-                Ocontact.Id = updus2(Index)
+            ReDim myUpdates(UBound(updateIds))
+            For Index = 0 To UBound(updateIds)
+                record = New Sforce30.sObject
+                record.type = tableName
+                record.Id = updateIds(Index)
                 If Not (IsNothing(flist)) Then
-                    Ocontact.Any = v_Xml
+                    record.Any = v_Xml
                 End If
                 ' new code
                 If Not (IsNothing(nullList)) Then
-                    Ocontact.fieldsToNull = nullList
+                    record.fieldsToNull = nullList
                 End If
 
                 ' end new code
 
-                myUpdates(Index) = Ocontact
+                myUpdates(Index) = record
             Next
 
             ' Sent in chunks of globalUpdateMax, as UpdateObjectsFromIDs does.
@@ -290,7 +288,7 @@ Public Class sForceDT
         Dim results() As Sforce30.SaveResult
         Dim myDOM As New XmlDocument
         Dim v_Xml() As XmlElement
-        Dim Ocontact As Sforce30.sObject
+        Dim record As Sforce30.sObject
         Dim myInserts(0) As Sforce30.sObject
 
         returnList = ""
@@ -303,13 +301,13 @@ Public Class sForceDT
             v_Xml(Index).InnerText = dlist(Index)
         Next
 
-        Ocontact = New Sforce30.sObject
-        Ocontact.type = tableName
-        Ocontact.Any = v_Xml
+        record = New Sforce30.sObject
+        record.type = tableName
+        record.Any = v_Xml
         If Not (IsNothing(nullList)) Then
-            Ocontact.fieldsToNull = nullList
+            record.fieldsToNull = nullList
         End If
-        myInserts(0) = Ocontact
+        myInserts(0) = record
         Try
             results = globalSForce.create(myInserts)
         Catch se As SoapException
@@ -382,7 +380,7 @@ Public Class sForceDT
             Dim Index As Integer
             Dim myDOM As New XmlDocument
             Dim v_Xml() As XmlElement
-            Dim Ocontact As Sforce30.sObject
+            Dim record As Sforce30.sObject
 
 
             ' One entry is recorded per add, in the same order as keyList. Once everything is
@@ -399,16 +397,16 @@ Public Class sForceDT
                 v_Xml(Index).InnerText = dlist(Index)
             Next
 
-            Ocontact = New Sforce30.sObject
+            record = New Sforce30.sObject
             ' The type is taken from tableName at add time, so tableName must be set before
             ' the first add.
-            Ocontact.type = tableName
-            Ocontact.Any = v_Xml
+            record.type = tableName
+            record.Any = v_Xml
             If Not (IsNothing(nulllist)) Then
-                Ocontact.fieldsToNull = nulllist
+                record.fieldsToNull = nulllist
             End If
             ReDim Preserve m_insertObjects(insertObjectIndex)
-            m_insertObjects(insertObjectIndex) = Ocontact
+            m_insertObjects(insertObjectIndex) = record
             insertObjectIndex += 1
             ' When the pending count reaches batchSize, the batch is flushed automatically.
             ' Lowering batchSize below the pending count makes the next add flush. Callers
@@ -487,7 +485,7 @@ Public Class sForceDT
             Dim Index As Integer
             Dim myDOM As New XmlDocument
             Dim v_Xml() As XmlElement
-            Dim Ocontact As Sforce30.sObject
+            Dim record As Sforce30.sObject
 
             If Not (IsNothing(flist)) Then
                 ReDim Preserve v_Xml(UBound(flist))
@@ -497,17 +495,17 @@ Public Class sForceDT
                 Next
             End If
 
-            Ocontact = New Sforce30.sObject
-            Ocontact.type = tableName
-            Ocontact.Id = idValue
+            record = New Sforce30.sObject
+            record.type = tableName
+            record.Id = idValue
             If Not (IsNothing(flist)) Then
-                Ocontact.Any = v_Xml
+                record.Any = v_Xml
             End If
             If Not (IsNothing(nulllist)) Then
-                Ocontact.fieldsToNull = nulllist
+                record.fieldsToNull = nulllist
             End If
             ReDim Preserve m_updateObjects(updateObjectIndex)
-            m_updateObjects(updateObjectIndex) = Ocontact
+            m_updateObjects(updateObjectIndex) = record
             updateObjectIndex += 1
             ' If an earlier flush failed, the count is already at or above batchSize, so every
             ' add retries the flush.
@@ -776,8 +774,8 @@ Public Class sForceDT
         Dim fieldIndex As Integer
         Dim v_Xml() As XmlElement
         Dim objvXml As XmlElement
-        Dim Ocontact As Sforce30.sObject
-        Dim oConts() As Sforce30.sObject
+        Dim record As Sforce30.sObject
+        Dim clones() As Sforce30.sObject
         Dim k As Integer
         Dim j As Integer
         Dim i As Integer
@@ -800,8 +798,8 @@ Public Class sForceDT
                     ' field elements.
                     ReDim v_Xml(fieldIndex)
                     rootElem = qRes.records(k)
-                    Ocontact = New Sforce30.sObject
-                    Ocontact.type = tableName
+                    record = New Sforce30.sObject
+                    record.type = tableName
                     For j = 0 To rootElem.Any.GetUpperBound(0)
                         objvXml = rootElem.Any(j)
                         ' Only fields named in fieldList with non-empty values are copied onto
@@ -822,9 +820,9 @@ Public Class sForceDT
                             fieldIndex = fieldIndex + 1
                         End If
                     Next
-                    Ocontact.Any = v_Xml
-                    ReDim Preserve oConts(objIndex)
-                    oConts(objIndex) = Ocontact
+                    record.Any = v_Xml
+                    ReDim Preserve clones(objIndex)
+                    clones(objIndex) = record
                     objIndex = objIndex + 1
                 Next
                 If qRes.done Then
@@ -836,7 +834,7 @@ Public Class sForceDT
         End If
         ' This is Nothing when the query fails or returns no rows. The clones have no Id, so
         ' creating them adds new records.
-        Return oConts
+        Return clones
 
     End Function
 
@@ -986,14 +984,14 @@ Public Class sForceDT
     Public Sub CloneAndMoveToMaster(ByVal objtype As String, ByVal ObjFieldName As String, ByVal ObjectID As String, ByVal MasterAccountID As String, _
                     ByVal FieldList As String, ByVal MasterOwnerID As String)
 
-        Dim oConts() As Sforce30.sObject
-        oConts = cloneSfObjs(objtype, ObjFieldName, ObjectID, MasterAccountID, FieldList, MasterOwnerID)
-        If Not IsNothing(oConts) Then
+        Dim clones() As Sforce30.sObject
+        clones = cloneSfObjs(objtype, ObjFieldName, ObjectID, MasterAccountID, FieldList, MasterOwnerID)
+        If Not IsNothing(clones) Then
             Dim sResults() As Sforce30.SaveResult
             ' These are new copies, and the original records are left unchanged. They are
             ' created in chunks of globalUpdateMax.
-            For i As Integer = 0 To UBound(oConts) Step globalUpdateMax
-                sResults = globalSForce.create(oConts.Skip(i).Take(globalUpdateMax).ToArray())
+            For i As Integer = 0 To UBound(clones) Step globalUpdateMax
+                sResults = globalSForce.create(clones.Skip(i).Take(globalUpdateMax).ToArray())
             Next
         End If
 
@@ -1147,11 +1145,11 @@ Public Class sForceDT
         Dim parentIds() As String = {}
         Dim newColumn As DataColumn
         Dim compId As String
-        Dim IDCout As Integer
+        Dim idCount As Integer
         ' compId holds the previous id. Its starting value only has to differ from the first
         ' MatchField value.
         compId = "ZZZZZZZZZZZZZZZ"
-        IDCout = 0
+        idCount = 0
         newColumn = New DataColumn(ObjectID)
         Dim newColumn2 As DataColumn = New DataColumn(ObjectPullField)
         newColumn.DataType = Type.GetType("System.String")
@@ -1167,10 +1165,10 @@ Public Class sForceDT
             ' Comparing each row with the previous id keeps every parent id once: A, A, B
             ' gives A, B.
             If newRow(MatchField) <> compId Then
-                ReDim Preserve parentIds(IDCout)
-                parentIds(IDCout) = newRow(MatchField)
-                compId = parentIds(IDCout)
-                IDCout = IDCout + 1
+                ReDim Preserve parentIds(idCount)
+                parentIds(idCount) = newRow(MatchField)
+                compId = parentIds(idCount)
+                idCount = idCount + 1
             End If
         Next
         ' Only the ObjectID and ObjectPullField columns are filled. sObject2DataSet skips
