@@ -51,18 +51,15 @@ Public Class sForceDT
         globalSForce.CallOptionsValue = callOptions
 
 
-        Dim Sresult As Boolean
         Try
             ' A custom endpoint from the Proxy settings receives the login.
             If globalEndpointURL <> "" Then globalSForce.Url = globalEndpointURL
             loginResult = globalSForce.login(UserName, Password)
         Catch se As SoapHeaderException
-            Sresult = False
             ' Exit Function leaves the return value at its default, so a failed login returns
             ' False.
             Exit Function
         Catch err As Exception
-            Sresult = False
             Exit Function
         End Try
         Try
@@ -76,7 +73,6 @@ Public Class sForceDT
             globalSForce.QueryOptionsValue = New QueryOptions
 
         Catch err As Exception
-            Sresult = False
             Exit Function
         End Try
 
@@ -89,8 +85,6 @@ Public Class sForceDT
 
         Dim myDOM As New XmlDocument
         Dim v_Xml() As XmlElement
-        Dim objFile As New System.IO.FileInfo(filename)
-        Dim sResult() As Sforce30.SaveResult
         Dim myInserts(0) As Sforce30.sObject
         Dim record As Sforce30.sObject
         ReDim Preserve v_Xml(2)
@@ -108,14 +102,14 @@ Public Class sForceDT
 
         myInserts(0) = record
         Try
-            sResult = globalSForce.create(myInserts)
+            globalSForce.create(myInserts)
         Catch se As SoapException
             Return False
         Catch err As Exception
             Return False
         End Try
-        ' True means only that create returned without throwing. The per-record results in
-        ' sResult are not examined.
+        ' True means only that create returned without throwing. The per-record results
+        ' are not examined.
         Return True
 
     End Function
@@ -140,13 +134,11 @@ Public Class sForceDT
                                     ByVal flist() As String, ByVal dlist() As String, _
                                     ByVal ErrorPrefix As String, Optional ByVal nullList() As String = Nothing)
         Dim Index As Integer
-        Dim i As Integer
         Dim j As Integer
         Dim updateIDx As Integer
         Dim chunkIds() As String
         Dim myDOM As New XmlDocument
         Dim v_Xml() As XmlElement
-        Dim results() As Sforce30.SaveResult
         Dim record As Sforce30.sObject
         Dim myUpdates() As Sforce30.sObject
         ' The ids are sent in chunks of globalUpdateMax. With 450 ids and a maximum of 200,
@@ -185,7 +177,7 @@ Public Class sForceDT
                 ' end new code
                 myUpdates(Index) = record
             Next
-            results = globalSForce.update(myUpdates)
+            globalSForce.update(myUpdates)
         Next updateIDx
     End Sub
 
@@ -201,7 +193,6 @@ Public Class sForceDT
         Dim Index As Integer
         Dim myDOM As New XmlDocument
         Dim v_Xml() As XmlElement
-        Dim results() As Sforce30.SaveResult
         Dim record As Sforce30.sObject
 
         Dim myUpdates() As Sforce30.sObject
@@ -271,7 +262,7 @@ Public Class sForceDT
 
             ' Sent in chunks of globalUpdateMax, as UpdateObjectsFromIDs does.
             For Index = 0 To UBound(myUpdates) Step globalUpdateMax
-                results = globalSForce.update(myUpdates.Skip(Index).Take(globalUpdateMax).ToArray())
+                globalSForce.update(myUpdates.Skip(Index).Take(globalUpdateMax).ToArray())
             Next
         End If
     End Sub
@@ -282,17 +273,13 @@ Public Class sForceDT
     Public Function InsertObject(ByVal tableName As String, ByVal flist() As String, _
                                  ByVal dlist() As String, ByVal ErrorPrefix As String, _
                                  Optional ByVal nullList() As String = Nothing) As String
-        Dim returnList As String
         Dim Index As Integer
-        Dim errorList As String
         Dim results() As Sforce30.SaveResult
         Dim myDOM As New XmlDocument
         Dim v_Xml() As XmlElement
         Dim record As Sforce30.sObject
         Dim myInserts(0) As Sforce30.sObject
 
-        returnList = ""
-        errorList = ""
         ' flist must not be Nothing here, and dlist must have at least as many entries as
         ' flist.
         ReDim Preserve v_Xml(UBound(flist))
@@ -329,9 +316,6 @@ Public Class sForceDT
     Public Class BatchInsertObjects
 
         Dim m_tableName As String = ""
-        Dim m_flist() As String
-        Dim m_dlist() As String
-        Dim m_nullList() As String
         Dim m_keyList() As String
 
         Dim m_extraKeyList() As String
@@ -417,7 +401,6 @@ Public Class sForceDT
         End Function
 
         Public Sub forceInsert()
-            Dim returnList As String = ""
             Dim Index As Integer
             If insertObjectIndex = 0 Then
                 Exit Sub
@@ -452,9 +435,6 @@ Public Class sForceDT
     Public Class BatchUpdateObjects
 
         Dim m_tableName As String = ""
-        Dim m_flist() As String
-        Dim m_dlist() As String
-        Dim m_nullList() As String
         Dim m_batchSize As Integer = 200
         Dim m_updateObjects() As Sforce30.sObject
         Dim updateObjectIndex As Integer = 0
@@ -515,15 +495,13 @@ Public Class sForceDT
         End Function
 
         Public Sub forceUpdate()
-            Dim returnList As String = ""
-            Dim Index As Integer
             Try
                 If updateObjectIndex = 0 Then
                     Exit Sub
                 End If
                 ' The pending objects are cleared only after update returns. After an
                 ' exception, they stay queued and are resent with the next flush.
-                Dim results As Sforce30.SaveResult() = globalSForce.update(m_updateObjects)
+                globalSForce.update(m_updateObjects)
                 m_updateObjects = Nothing
                 updateObjectIndex = 0
             Catch se As SoapException
@@ -566,13 +544,12 @@ Public Class sForceDT
         End Function
 
         Public Sub forceUpdate()
-            Dim returnList As String = ""
 
             If updateObjectIndex = 0 Then
                 Exit Sub
             End If
 
-            Dim results As Sforce30.SaveResult() = globalSForce.update(m_updateObjects)
+            globalSForce.update(m_updateObjects)
             m_updateObjects = Nothing
             updateObjectIndex = 0
 
@@ -622,12 +599,10 @@ Public Class sForceDT
         ''' Call this after the last add to delete the Ids still pending.
         ''' </summary>
         Public Sub forceDelete()
-            Dim returnList As String = ""
-            Dim Index As Integer
             If deleteObjectIndex = 0 Then
                 Exit Sub
             End If
-            Dim results As Sforce30.DeleteResult() = globalSForce.delete(m_deleteObjects)
+            globalSForce.delete(m_deleteObjects)
             m_deleteObjects = Nothing
             deleteObjectIndex = 0
         End Sub
@@ -778,7 +753,6 @@ Public Class sForceDT
         Dim clones() As Sforce30.sObject
         Dim k As Integer
         Dim j As Integer
-        Dim i As Integer
 
         Dim sQuery As String
         Dim qRes As Sforce30.QueryResult
@@ -912,7 +886,7 @@ Public Class sForceDT
         ' An empty file gives an empty array and an empty string. Base64 grows data by 4/3, so
         ' 3 MB of bytes becomes 4 MB of text.
         ReDim fileBytes(fileStream.Length - 1)
-        Dim bytesRead As Long = fileStream.Read(fileBytes, 0, fileStream.Length)
+        fileStream.Read(fileBytes, 0, fileStream.Length)
         fileStream.Close()
         retBase64String = System.Convert.ToBase64String(fileBytes, 0, fileBytes.Length)
         Return retBase64String
@@ -987,11 +961,10 @@ Public Class sForceDT
         Dim clones() As Sforce30.sObject
         clones = cloneSfObjs(objtype, ObjFieldName, ObjectID, MasterAccountID, FieldList, MasterOwnerID)
         If Not IsNothing(clones) Then
-            Dim sResults() As Sforce30.SaveResult
             ' These are new copies, and the original records are left unchanged. They are
             ' created in chunks of globalUpdateMax.
             For i As Integer = 0 To UBound(clones) Step globalUpdateMax
-                sResults = globalSForce.create(clones.Skip(i).Take(globalUpdateMax).ToArray())
+                globalSForce.create(clones.Skip(i).Take(globalUpdateMax).ToArray())
             Next
         End If
 
@@ -1139,8 +1112,6 @@ Public Class sForceDT
             ByVal sfObject As String, ByVal ObjectID As String, ByVal ObjectPullField As String) As DataSet
         Dim parentSet As New DataSet
         Dim newRow As DataRow
-        Dim i As Integer
-        Dim j As Integer
         Dim ContactRows() As DataRow
         Dim parentIds() As String = {}
         Dim newColumn As DataColumn
@@ -1181,7 +1152,6 @@ Public Class sForceDT
 
         Dim ContinueSearch As Boolean = True
 
-        Dim objIndex As Integer
         Dim sObjCol() As Sforce30.sObject
         Dim qRes As Sforce30.QueryResult
         Try
@@ -1207,8 +1177,6 @@ Public Class sForceDT
 
         Dim ContinueSearch As Boolean = True
 
-        Dim objIndex As Integer
-        Dim sObjCol() As Sforce30.sObject
         Dim qRes As Sforce30.QueryResult
         ' There is no catch here, so query errors reach the caller.
         qRes = globalSForce.query(ObjSOQL)
@@ -1250,10 +1218,8 @@ Public Class sForceDT
         ' added new enhancement to download CSV
         Dim sQuery As String
         Dim qRes As QueryResult
-        Dim results() As Sforce30.SaveResult
         Dim rootElem As Sforce30.sObject
         Dim objvXml() As Xml.XmlElement
-        Dim fieldElement As Xml.XmlElement
         Dim i As Integer = 0
         Dim j As Integer = 0
         Dim returnString As String = ""
