@@ -219,19 +219,19 @@ Friend Module sfutil
 
         ' Unlisted values fall back to String.
         Select Case inType
-            Case 5
+            Case soapType.xsdstring
                 retType = Type.GetType("System.String")
-            Case 4
+            Case soapType.xsdint
                 retType = Type.GetType("System.Int32")
-            Case 3
+            Case soapType.xsddouble
                 retType = Type.GetType("System.Double")
-            Case 2
+            Case soapType.xsdboolean
                 retType = Type.GetType("System.Boolean")
-            Case 6
+            Case soapType.xsddate
                 retType = Type.GetType("System.DateTime")
-            Case 7
+            Case soapType.xsddateTime
                 retType = Type.GetType("System.DateTime")
-            Case 0
+            Case soapType.tnsID
                 retType = Type.GetType("System.String")
             Case Else
                 retType = Type.GetType("System.String")

@@ -209,7 +209,7 @@ Public Class DataCallTests
         Assert.Equal(True, one.Rows(0)("IsWon"))
         Assert.Equal(New Date(2026, 11, 30), one.Rows(0)("CloseDate"))
 
-        Dim picked As DataTable = dt.objectIDtoDataSet("Contact", "003000000000003AAA", {"Id", "Email"}, {0, 5}).Tables(0)
+        Dim picked As DataTable = dt.objectIDtoDataSet("Contact", "003000000000003AAA", {"Id", "Email"}, {Sforce30.soapType.tnsID, Sforce30.soapType.xsdstring}).Tables(0)
         Assert.Equal("ann.lee@globex.example", picked.Rows(0)("Email"))
 
         Dim fields() As String = Nothing
