@@ -35,7 +35,7 @@ Public Class ProxySetting
         SaveSetting("Send2Salesforce", "Globals", "UseProxy", globalUseProxy.ToString())
         globalProxyServer = OptionsTbProxyServer.Text
         globalProxyServer = globalProxyServer.Replace("http://", "")
-        SaveSetting("Send2Salesforce", "Globals", "ProxyServer", globalProxyServer.ToString())
+        SaveSetting("Send2Salesforce", "Globals", "ProxyServer", globalProxyServer)
         ' A port that is not a number leaves the one in use, so the other settings are still saved.
         If IsNumeric(OptionTbPort.Text) Then globalProxyPort = CInt(OptionTbPort.Text)
         SaveSetting("Send2Salesforce", "Globals", "ProxyPort", globalProxyPort.ToString())

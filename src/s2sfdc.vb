@@ -26,12 +26,12 @@ Public Class s2sfdc
         Dim retval As Long
         ' Only SND_NOSTOP is passed and SND_ASYNC is not, so the call returns after the chime has
         ' played.
-        retval = PlaySound(System.AppDomain.CurrentDomain.BaseDirectory & "chime.wav", 0&, SND_NOSTOP)
+        retval = PlaySound(System.AppDomain.CurrentDomain.BaseDirectory & "chime.wav", IntPtr.Zero, SND_NOSTOP)
         If retval = 0& Then Beep()
     End Sub
     Private Sub beepSound()
         Dim retval As Long
-        retval = PlaySound(System.AppDomain.CurrentDomain.BaseDirectory & "beep_006.wav", 0&, SND_NOSTOP)
+        retval = PlaySound(System.AppDomain.CurrentDomain.BaseDirectory & "beep_006.wav", IntPtr.Zero, SND_NOSTOP)
         If retval = 0& Then Beep()
     End Sub
     ''' <summary>
@@ -112,7 +112,7 @@ Public Class s2sfdc
                 numfiles = numfiles + 1
             End If
         Next
-        UiStatusBar1.Panels("File").Text = CStr(globalUploadFileNames.Length) & " Files Loaded"
+        UiStatusBar1.Panels("File").Text = globalUploadFileNames.Length & " Files Loaded"
         UiStatusBar1.Panels("FileProgress").Text = "Version: " & globalVersion
         ' Setting Checked here raises UiCheckBoxSaveLogin_CheckedChanged. That disables the login
         ' boxes and writes the same Auto value back.
@@ -122,7 +122,7 @@ Public Class s2sfdc
                 Dim CredentialObj As New System.Net.NetworkCredential
 
                 ' The True argument bypasses the proxy for local addresses.
-                globalIWebProxy = New System.Net.WebProxy("http://" & globalProxyServer & ":" & CStr(globalProxyPort), True)
+                globalIWebProxy = New System.Net.WebProxy("http://" & globalProxyServer & ":" & globalProxyPort, True)
                 CredentialObj.Domain = globalProxyDomain
                 CredentialObj.UserName = globalProxyUserName
                 CredentialObj.Password = globalProxyPassword
@@ -193,7 +193,7 @@ Public Class s2sfdc
         soqlstmt = soqlstmt + "}  RETURNING contact(id,firstname, lastname,email),account(id,name,billingcity,billingstate),opportunity(id,name,stagename,amount),case(id,subject,type,casenumber)"
         ds = dt.GetSearchResults(soqlstmt)
         If IsNothing(ds) Then
-            MsgBox("No objects found", CLng(vbOKOnly + vbInformation), "Send to salesforce")
+            MsgBox("No objects found", vbOKOnly + vbInformation, "Send to salesforce")
             Exit Sub
         End If
 
@@ -500,7 +500,7 @@ Public Class s2sfdc
             UiStatusBar1.Panels("Status").Text = "Logged In"
             loginSound()
         Else
-            MsgBox("Error in login", CLng(vbOKOnly + vbExclamation), "Send2Salesforce")
+            MsgBox("Error in login", vbOKOnly + vbExclamation, "Send2Salesforce")
             UiStatusBar1.Panels("Status").Text = "Not Logged In"
         End If
     End Sub
@@ -558,7 +558,7 @@ Public Class s2sfdc
                 For Each f As String In globalFileNames
                     msg = msg + vbCrLf + f
                 Next
-                MsgBox(msg, CLng(vbOKOnly + vbInformation), "Send2Salesforce")
+                MsgBox(msg, vbOKOnly + vbInformation, "Send2Salesforce")
         End Select
     End Sub
 End Class
