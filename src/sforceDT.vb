@@ -170,11 +170,9 @@ Public Class sForceDT
                     ' receive identical field values.
                     record.Any = v_Xml
                 End If
-                ' new code
                 If Not (IsNothing(nullList)) Then
                     record.fieldsToNull = nullList
                 End If
-                ' end new code
                 myUpdates(Index) = record
             Next
             globalSForce.update(myUpdates)
@@ -250,13 +248,9 @@ Public Class sForceDT
                 If Not (IsNothing(flist)) Then
                     record.Any = v_Xml
                 End If
-                ' new code
                 If Not (IsNothing(nullList)) Then
                     record.fieldsToNull = nullList
                 End If
-
-                ' end new code
-
                 myUpdates(Index) = record
             Next
 
@@ -1215,7 +1209,6 @@ Public Class sForceDT
                             ByVal OriginalFlist() As String, _
                             ByVal ErrorPrefix As String) As String
 
-        ' added new enhancement to download CSV
         Dim sQuery As String
         Dim qRes As QueryResult
         Dim rootElem As Sforce30.sObject

@@ -1,6 +1,6 @@
 ''' <summary>
-''' The main window's jobs through the real forms under Xvfb, against the stand-in server. Each
-''' starts with the agreement accepted and the run counter off a multiple of 5.
+''' The main window and its dialogs through the real forms under Xvfb, against the stand-in
+''' server. Each test starts with the agreement accepted and the run counter off a multiple of 5.
 ''' </summary>
 Public Class MainWindowTests
     Implements IDisposable
