@@ -17,7 +17,7 @@ Friend Module sfutil
         Dim tabCnt As Integer = 0
         Dim tList As String
         Dim tArray() As String = Nothing
-        Dim tempArray() As String = Nothing
+        Dim typeNames() As String = Nothing
         Dim tname As String
         Dim i, k As Integer
         Dim nCol As DataColumn
@@ -29,7 +29,7 @@ Friend Module sfutil
         For Each sR In searchRes.searchRecords
             ' Only the first record of each type decides that table's columns; later records
             ' of the type add none.
-            If Not (inListArray(sR.record.type, tempArray)) Then
+            If Not (inListArray(sR.record.type, typeNames)) Then
                 tList = sR.record.type
 
                 For k = 0 To sR.record.Any.Length - 1
@@ -37,8 +37,8 @@ Friend Module sfutil
                 Next
 
                 ReDim Preserve tArray(tabCnt)
-                ReDim Preserve tempArray(tabCnt)
-                tempArray(tabCnt) = sR.record.type
+                ReDim Preserve typeNames(tabCnt)
+                typeNames(tabCnt) = sR.record.type
                 tArray(tabCnt) = tList
                 tabCnt += 1
             End If
